@@ -187,7 +187,7 @@ Partial Class NS_BedShifting
                 Exit Sub
             End If
 
-            oGenFunc.ConvertToDate(txtOccuppiedDate.Value, oDto.OccupyDate, "dd/MM/yyyy hh:mm:ss tt")
+            ConvertToDate(txtOccuppiedDate.Value, oDto.OccupyDate, "dd/MM/yyyy hh:mm:ss tt")
             Dim strOccStatus As String = oBll.CheckOccupDate(oDto.OccupyDate, Div_IP_Number.InnerText)
             Select Case strOccStatus
                 Case "LG"
@@ -212,7 +212,7 @@ Partial Class NS_BedShifting
             If dtds.Rows.Count > 0 Then
                 If Not IsDBNull(dtds.Rows(0)("CurrentDate")) Then
 
-                    oGenFunc.ConvertToDate(CType(dtds.Rows(0)("CurrentDate"), String), dtCurrentDate, "dd/MM/yyyy hh:mm:ss tt")
+                    ConvertToDate(CType(dtds.Rows(0)("CurrentDate"), String), dtCurrentDate, "dd/MM/yyyy hh:mm:ss tt")
 
                     If oDto.OccupyDate > dtCurrentDate Then
 
@@ -422,7 +422,7 @@ Partial Class NS_BedShifting
                 sDate = sDate & dateCur(1) & "/"
             End If
             sDate = sDate & dateCur(2)
-            Return DateTime.TryParseExact(sDate, sDateFormat, System.Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.AdjustToUniversal, dReturnDate)
+            Return DateTime.TryParseExact(sDate, sDateFormat, System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.AdjustToUniversal, dReturnDate)
         Catch ex As Exception
             Return False
         End Try
