@@ -531,6 +531,27 @@ Partial Class NS_BedShifting
         End Try
         Return result
     End Function
+    <WebMethod()>
+    Public Shared Function GetBedList(ByVal paramData As Dictionary(Of String, String)) As Dictionary(Of String, String)
+        Dim oGenFun As New GenFunction
+        Dim SftBll As New BedShiftListBLL
+        Dim result As New Dictionary(Of String, String)
+        Dim SearchBuilder As New StringBuilder()
+        Try
+            Dim dt As DataTable = SftBll.GetBedList(paramData.Item("hocode"), paramData.Item("nscode"), paramData.Item("all") = "Y")
+            For Each dr As DataRow In dt.Rows
+                SearchBuilder.Append("<tr")
+                For Each dc As DataColumn In dt.Columns
+                    SearchBuilder.Append(" data-" + dc.ColumnName.ToLower() + "='" + HttpUtility.HtmlAttributeEncode(dr(dc).ToString()) + "'")
+                Next
+                SearchBuilder.Append("><td>" + HttpUtility.HtmlEncode(dr("BDC_NO").ToString()) + "</td><td>" + HttpUtility.HtmlEncode(dr("RTC_DESC").ToString()) + "</td><td>" + HttpUtility.HtmlEncode(dr("NSC_DESC").ToString()) + "</td><td>" + If(dr("OCCUPIED").ToString() = "Y", "Shared, occupied", If(dr("BDC_SHAREDBED").ToString() = "Y", "Shared, vacant", "Vacant")) + "</td></tr>")
+            Next
+            result.Add("rows", SearchBuilder.ToString())
+        Catch ex As Exception
+            oGenFun.AddToLogFile("Method : " + Reflection.MethodBase.GetCurrentMethod.Name + " , Exception: " & ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+        End Try
+        Return result
+    End Function
     Private Function LoadSpecificRights() As Boolean
         Dim oMenuBLL As New MenuBLL()
         Dim t As New DataTable()

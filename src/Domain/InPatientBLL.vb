@@ -90,6 +90,15 @@ Namespace Datamate.Mediware.CAS.Domain
 
     Public Class BedShiftListBLL
 
+        ''' <summary>The beds of the hospital that can take a patient, vacant and shared ones; without all only those of one nursing station.</summary>
+        Public Function GetBedList(ByVal sHoCode As String, ByVal sNsCode As String, ByVal bAll As Boolean) As DataTable
+            Return DataAccess.GetData("SELECT b.BD_CODE, b.BDC_NO, r.RT_CODE, t.RTC_DESC, r.RC_CODE, r.NS_CODE, n.NSC_DESC, t.RTC_ICU, b.BDC_SHAREDBED, " &
+                "CASE WHEN EXISTS (SELECT 1 FROM ROOM_ALLOCATION a WHERE a.BD_CODE = b.BD_CODE AND a.RMD_RELESEDATE IS NULL) THEN 'Y' ELSE 'N' END AS OCCUPIED " &
+                "FROM BED b JOIN ROOM r ON r.RM_CODE = b.RM_CODE JOIN ROOM_TYPE t ON t.RT_CODE = r.RT_CODE JOIN NURSING_STATION n ON n.NS_CODE = r.NS_CODE " &
+                "WHERE b.MH_CODE = @HoCode AND (b.BDC_STATUS = 'V' OR b.BDC_SHAREDBED = 'Y') AND (@All = 1 OR r.NS_CODE = @NsCode) ORDER BY n.NSC_DESC, b.BDC_NO",
+                "@HoCode", sHoCode, "@All", If(bAll, 1, 0), "@NsCode", sNsCode)
+        End Function
+
         ''' <summary>Above 0 while the bed's room type is in the package and its days are not used up, -1 once used up, 0 when not in the package.</summary>
         Public Function GetPackageBedAvail(ByVal sPkCode As String, ByVal sBdCode As String, ByVal sIpNo As String) As Integer
             Dim dt As DataTable = DataAccess.GetData("SELECT p.RT_CODE, p.PKN_DAYS FROM PACKAGE_ROOM p JOIN ROOM r ON r.RT_CODE = p.RT_CODE JOIN BED b ON b.RM_CODE = r.RM_CODE " &
