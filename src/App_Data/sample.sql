@@ -15,12 +15,12 @@ INSERT INTO PACKAGE VALUES ('PK01', 'Knee Replacement Package');
 INSERT INTO PACKAGE_ROOM VALUES ('PK01', 'RT02', 3), ('PK01', 'RT03', 1);
 INSERT INTO IP_ADMISSION VALUES
     ('IP001', 'PT1001', datetime('now', 'localtime', '-3 days', 'start of day', '+9 hours'), 'DR01', NULL, 'A', NULL, 'MH01'),
-    ('IP002', 'PT1002', datetime('now', 'localtime', '-2 days', 'start of day', '+10 hours'), 'DR02', 'PK01', 'A', NULL, 'MH01'),
+    ('IP002', 'PT1002', datetime('now', 'localtime', '-4 days', 'start of day', '+10 hours'), 'DR02', 'PK01', 'A', NULL, 'MH01'),
     ('IP003', 'PT1003', datetime('now', 'localtime', '-1 days', 'start of day', '+8 hours'), 'DR01', NULL, 'A', NULL, 'MH01'),
     ('IP004', 'PT1004', datetime('now', 'localtime', '-10 days', 'start of day', '+9 hours'), 'DR02', NULL, 'D', datetime('now', 'localtime', '-5 days', 'start of day', '+11 hours'), 'MH01');
 INSERT INTO ROOM_ALLOCATION (IP_NO, BD_CODE, RT_CODE, RC_CODE, RMC_NURSTATION, RMC_OCCUPBY, RMD_OCCUPDATE, RMD_RELESEDATE, PK_CODE, RMC_RENTTYPE, MH_CODE) VALUES
     ('IP001', 'BD01', 'RT01', 'RC01', 'General Ward Station', 'P', datetime('now', 'localtime', '-3 days', 'start of day', '+9 hours'), NULL, NULL, 'N', 'MH01'),
-    ('IP002', 'BD04', 'RT02', 'RC02', 'General Ward Station', 'P', datetime('now', 'localtime', '-2 days', 'start of day', '+10 hours'), NULL, 'PK01', 'N', 'MH01'),
+    ('IP002', 'BD04', 'RT02', 'RC02', 'General Ward Station', 'P', datetime('now', 'localtime', '-4 days', 'start of day', '+10 hours'), NULL, 'PK01', 'N', 'MH01'),
     ('IP003', 'BD05', 'RT02', 'RC02', 'General Ward Station', 'P', datetime('now', 'localtime', '-1 days', 'start of day', '+8 hours'), NULL, NULL, 'N', 'MH01'),
     ('IP003', 'BD02', 'RT01', 'RC01', 'General Ward Station', 'B', datetime('now', 'localtime', '-1 days', 'start of day', '+9 hours'), NULL, NULL, 'N', 'MH01'),
     ('IP004', 'BD03', 'RT01', 'RC01', 'General Ward Station', 'P', datetime('now', 'localtime', '-10 days', 'start of day', '+9 hours'), datetime('now', 'localtime', '-5 days', 'start of day', '+11 hours'), NULL, 'N', 'MH01');
