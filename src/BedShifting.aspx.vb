@@ -58,7 +58,7 @@ Partial Class NS_BedShifting
                     GenderAge = GenderAge & dtInfoOid.Rows(0)("PTN_DAYAGE") & "D"
                 End If
 
-                Div_Patient_Name.InnerHtml = ptname + "&nbsp;,&nbsp;  <span>" + GenderAge + "</span>"
+                Div_Patient_Name.InnerHtml = HttpUtility.HtmlEncode(ptname) + "&nbsp;,&nbsp;  <span>" + GenderAge + "</span>"
             End If
             Dim sBdCode, sDoctorName, sNursingStation As String
             Dim sRoomType As String
@@ -481,7 +481,7 @@ Partial Class NS_BedShifting
 
                 SearchBuilder = SearchBuilder.Append("<div id='divAllocation' style='min-height:100px;max-height:300px;overflow:auto;'>")
                 For k = 0 To dt.Rows.Count - 1
-                    SearchBuilder = SearchBuilder.Append("" + If(i < 10, "&nbsp;", "") & i & ". " + StrConv(dt.Rows(k)("PTC_PTNAME").ToString(), VbStrConv.ProperCase) + "</br> ")
+                    SearchBuilder = SearchBuilder.Append("" + If(i < 10, "&nbsp;", "") & i & ". " + HttpUtility.HtmlEncode(StrConv(dt.Rows(k)("PTC_PTNAME").ToString(), VbStrConv.ProperCase)) + "</br> ")
                     i = i + 1
                 Next k
                 SearchBuilder = SearchBuilder.Append("</div>")

@@ -17,6 +17,9 @@ Public Class PageTests
         Assert.Contains(">Dr. Vikram Menon<", browser.Html)
         Assert.Contains(">Knee Replacement Package<", browser.Html)
         Assert.Matches("lblBedNo_0"" data-currbed=""BD04"">R102<", browser.Html)
+        Host.Sql("UPDATE PATIENT SET PTC_PTNAME = 'meera nair <twin a>' WHERE PT_NO = 'PT1002';")
+        browser.Open("Pt_No=PT1002&IpNo=IP002&AdmitDate=x&DoCode=DR02")
+        Assert.Contains(">Meera Nair &lt;Twin A&gt;&nbsp;,", browser.Html)
     End Sub
 
     <Fact>

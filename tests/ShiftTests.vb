@@ -88,6 +88,9 @@ Public Class ShiftTests
         Dim result = CType(New Browser(Host).CallPage("GetPatientOccupied", New Dictionary(Of String, String) From {{"bdcode", "BD05"}, {"hocode", "MH01"}}), Dictionary(Of String, Object))
         Assert.Contains("1. Joseph Thomas", CStr(result("pnames")))
         Assert.Contains("Shift this patient also?", CStr(result("pnames")))
+        Host.Sql("UPDATE PATIENT SET PTC_PTNAME = 'joseph thomas <baby>' WHERE PT_NO = 'PT1003';")
+        result = CType(New Browser(Host).CallPage("GetPatientOccupied", New Dictionary(Of String, String) From {{"bdcode", "BD05"}, {"hocode", "MH01"}}), Dictionary(Of String, Object))
+        Assert.Contains("1. Joseph Thomas &lt;Baby&gt;</br>", CStr(result("pnames")))
     End Sub
 
     <Fact>
