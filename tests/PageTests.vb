@@ -43,10 +43,13 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub WithoutSession_RedirectsToSignIn()
+    Public Sub WithoutSession_RedirectsToSignIn_WithoutHoCode_StillShowsThePatient()
         Dim browser As New Browser(Host, Nothing)
         Dim response = browser.Open("Pt_No=PT1001&IpNo=IP001")
         Assert.Equal(Net.HttpStatusCode.Found, response.StatusCode)
         Assert.Contains("/Login.aspx?ReturnUrl=%2fNS%2fBedShifting.aspx", response.Headers.Location.OriginalString)
+        Dim withoutHoCode As New Browser(Host, "U01", Nothing)
+        Assert.Equal(Net.HttpStatusCode.OK, withoutHoCode.Open("Pt_No=PT1001&IpNo=IP001").StatusCode)
+        Assert.Contains(">Ravi Kumar&nbsp;,", withoutHoCode.Html)
     End Sub
 End Class

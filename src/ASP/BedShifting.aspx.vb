@@ -1201,9 +1201,7 @@ Namespace ASP
             __w.Write(" <b>Share Rent</b>  ")
             parameterContainer.Controls(1).RenderControl(__w)
             Me.WriteUTF8ResourceString(__w, 32776, 5394, True)
-            ' Unlike the earlier HoCode writes, ToString() here throws NullReferenceException when
-            ' HoCode is not in the session.
-            __w.Write(Session("HoCode").ToString())
+            __w.Write(Session("HoCode"))
             Me.WriteUTF8ResourceString(__w, 38170, 1328, True)
             __w.Write(HttpUtility.JavaScriptStringEncode(Request("Cmodule")))
             Me.WriteUTF8ResourceString(__w, 39498, 2110, True)
