@@ -401,6 +401,7 @@ Partial Class NS_BedShifting
         Catch ex As Exception
             Dim oGenFun As New GenFunction()
             oGenFun.AddToLogFile("Method : " + Reflection.MethodBase.GetCurrentMethod.Name + " , Exception: " & ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+            oGenFun.RunScript(Me, "ShowError('Error','While Save ');", False)
         End Try
     End Sub
     Private Shared Function JsText(ByVal value As Object) As String
