@@ -11,8 +11,9 @@ Public Class AfterShiftTests
     <Fact>
     Public Sub CleaningRequest_StoredForABed_RefusedWithoutOne()
         Dim browser As New Browser(Host)
-        Dim request As New Dictionary(Of String, String) From {{"bedcode", "BD01"}, {"status", "U"}, {"reason", "Linen change"}, {"docode", "DR01"}, {"ipno", "IP001"}}
+        Dim request As New Dictionary(Of String, String) From {{"bedcode", "BD01"}, {"status", "U"}, {"reason", "Bystander's linen"}, {"docode", "DR01"}, {"ipno", "IP001"}}
         Assert.Equal(True, browser.CallPage("CleaningRequest", request))
+        Assert.Equal("BD01|Bystander's linen", Host.Sql("SELECT BD_CODE, CRC_REMARKS FROM CLEANING_REQUEST;").Trim())
         request("bedcode") = ""
         Assert.Equal(False, browser.CallPage("CleaningRequest", request))
     End Sub

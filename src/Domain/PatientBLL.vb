@@ -55,12 +55,12 @@ Namespace Datamate.Mediware.CAS.Domain
 
     Public Class HouseKeepingBLL
 
-        ''' <summary>Stores a cleaning request for a bed; True when stored.</summary>
+        ''' <summary>Stores a cleaning request for a bed; True when stored. sRemarks comes with each quote doubled, as for a SQL literal, and is stored as typed.</summary>
         Public Function updateCompleteClRequest(ByVal oDto As CleaningRequestDto) As Boolean
             Using oConn = DataAccess.OpenConnection()
                 Return DataAccess.Execute(oConn, Nothing, "INSERT INTO CLEANING_REQUEST (BD_CODE, CRD_DATE, CRC_STATUS, CRC_REMARKS, CRC_EMPID, CRC_LOCATION, CRC_REQFROM, DO_CODE, IP_NO, MH_CODE) " &
                     "SELECT BD_CODE, @Date, @Status, @Remarks, @EmpId, @Location, @ReqFrom, @DoCode, @IpNo, @HoCode FROM BED WHERE BD_CODE = @BdCode",
-                    "@Date", oDto.dtCleanedDate, "@Status", oDto.cStatus, "@Remarks", oDto.sRemarks, "@EmpId", oDto.sEmpId, "@Location", oDto.sCleanedLocation,
+                    "@Date", oDto.dtCleanedDate, "@Status", oDto.cStatus, "@Remarks", oDto.sRemarks.Replace("''", "'"), "@EmpId", oDto.sEmpId, "@Location", oDto.sCleanedLocation,
                     "@ReqFrom", oDto.ReqFrom, "@DoCode", oDto.DoCode, "@IpNo", oDto.ipno, "@HoCode", oDto.MH_CODE, "@BdCode", oDto.sbedcode) = 1
             End Using
         End Function
