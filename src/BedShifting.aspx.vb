@@ -524,8 +524,8 @@ Partial Class NS_BedShifting
                     msg = "Bed not under Package"
                 End If
             End If
-            result.Add("msg", msg.ToString())
-            result.Add("pk", pkcode.ToString())
+            result.Add("msg", msg)
+            result.Add("pk", pkcode)
 
         Catch ex As Exception
             oGenFun.AddToLogFile("Method : " + Reflection.MethodBase.GetCurrentMethod.Name + " , Exception: " & ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
